@@ -5,9 +5,9 @@ Imports System.Windows.Input
 Partial Public Class MAF_Execution
 
     ''' <summary>
-    ''' Each of a5 to a14 holds the raw registry value for the section with the same number, or
-    ''' Nothing when the key or value is missing. They are untyped, so the "YES" tests below are
-    ''' late-bound comparisons.
+    ''' a5 to a14, named after the panels MAF5 to MAF14, hold the raw registry values "1" to "10"
+    ''' of the execution quizzes, or Nothing when the key or value is missing. They are untyped, so
+    ''' the "YES" tests below are late-bound comparisons.
     ''' </summary>
     Dim a5
     Dim a6
@@ -30,22 +30,22 @@ Partial Public Class MAF_Execution
     ''' only in a new instance.
     ''' </summary>
     Public Sub New()
-        ' Value name "5" drives icon image_af_1 and panel MAF5. The value name is always the icon
-        ' number plus 4, so image_af_10 reads "14". A missing value gives Nothing, which compares
+        ' Value name "1", the PP&E quiz's number, drives icon image_af_1 and panel MAF5. The value
+        ' name is the icon number, so image_af_10 reads "10". A missing value gives Nothing, which compares
         ' unequal to "YES", so the section stays locked. The value must be stored as a string,
         ' because a numeric value makes the late-bound comparison try to convert "YES" to a
         ' number, which throws. With the default Option Compare Binary the match is
         ' case-sensitive.
-        a5 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\AuditFile", "5", Nothing)
-        a6 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\AuditFile", "6", Nothing)
-        a7 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\AuditFile", "7", Nothing)
-        a8 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\AuditFile", "8", Nothing)
-        a9 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\AuditFile", "9", Nothing)
-        a10 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\AuditFile", "10", Nothing)
-        a11 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\AuditFile", "11", Nothing)
-        a12 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\AuditFile", "12", Nothing)
-        a13 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\AuditFile", "13", Nothing)
-        a14 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\AuditFile", "14", Nothing)
+        a5 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\AuditFile", "1", Nothing)
+        a6 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\AuditFile", "2", Nothing)
+        a7 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\AuditFile", "3", Nothing)
+        a8 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\AuditFile", "4", Nothing)
+        a9 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\AuditFile", "5", Nothing)
+        a10 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\AuditFile", "6", Nothing)
+        a11 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\AuditFile", "7", Nothing)
+        a12 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\AuditFile", "8", Nothing)
+        a13 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\AuditFile", "9", Nothing)
+        a14 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\AuditFile", "10", Nothing)
 
         ' This is the folder of the assembly, not the current directory, so the PDFs resolve the
         ' same wherever the program is started from.
@@ -91,7 +91,7 @@ Partial Public Class MAF_Execution
     End Sub
 
     ''' <summary>
-    ''' image_af_2 pairs with a6 and MAF6. Every icon here follows the same number-plus-4 rule.
+    ''' image_af_2 pairs with a6, value "2" and MAF6. Every icon here follows the same rule.
     ''' </summary>
     Private Sub image_af_2_MouseDown(sender As Object, e As MouseButtonEventArgs) Handles image_af_2.MouseDown
         If a6 = "YES" Then

@@ -7,7 +7,7 @@ Public Class runGame
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        wb_game.Navigate(New Uri("http://192.168.0.169:8000/reflector/index.html"))
+        wb_game.Navigate(New Uri(System.Configuration.ConfigurationManager.AppSettings("GameUrl")))
 
     End Sub
 End Class

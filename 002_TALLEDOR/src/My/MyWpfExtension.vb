@@ -12,12 +12,12 @@ Module MyWpfExtension
     ''' Returns the current WPF Application
     ''' </summary>
     <System.Diagnostics.CodeAnalysis.SuppressMessage("Microsoft.Performance", "CA1811:AvoidUncalledPrivateCode")> _
-    Friend ReadOnly Property Application() As Global.TALLEDOR.Application
+    Friend ReadOnly Property Application() As Global.TALLEDOR_DEMO.Application
         Get
             ' CType throws InvalidCastException if the running Application is not a
-            ' TALLEDOR.Application. It returns Nothing when no WPF Application exists yet, for
+            ' TALLEDOR_DEMO.Application. It returns Nothing when no WPF Application exists yet, for
             ' example before startup or in a test host.
-            Return CType(Global.System.Windows.Application.Current, Global.TALLEDOR.Application)
+            Return CType(Global.System.Windows.Application.Current, Global.TALLEDOR_DEMO.Application)
         End Get
     End Property
 
@@ -80,12 +80,6 @@ Module MyWpfExtension
         End Get
     End Property
 
-    ''' <summary>
-    ''' The Visual Basic compiler uses this attribute to find the create and dispose methods by
-    ''' name. The two method-name strings must match Create__Instance__ and Dispose__Instance__
-    ''' exactly, or My.Windows stops binding.
-    ''' </summary>
-    <Global.Microsoft.VisualBasic.MyGroupCollection("System.Windows.Window", "Create__Instance__", "Dispose__Instance__", "My.MyWpfExtenstionModule.Windows")> _
     <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Never)> _
     Friend NotInheritable Class MyWindows
         <Global.System.Diagnostics.DebuggerHidden()> _

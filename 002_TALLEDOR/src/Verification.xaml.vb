@@ -1,0 +1,6 @@
+''' <summary>
+''' Window code-behind with no members; its XAML holds only an empty grid.
+''' </summary>
+Public Class Verification
+
+End Class
