@@ -89,13 +89,15 @@ Partial Public Class AuditConcluding
         Next
     End Sub
     Private Sub image_ae_lm1_MouseDown(sender As Object, e As MouseButtonEventArgs) Handles image_ae_lm1.MouseDown
-        ' Errors are ignored here, so a failed copy or launch still marks the lesson as run.
+        ' Errors are skipped here, and a failed copy or launch leaves before the lesson is marked as
+        ' run.
         On Error Resume Next
 
         ' The files must be copied before the launcher starts, because Launch_Story.exe is one of
         ' the copied files.
         copy_files(15)
         System.Diagnostics.Process.Start(My.Application.Info.DirectoryPath & "\m\15\Launch_Story.exe")
+        If Err.Number <> 0 Then Exit Sub
 
         ' The date is written day first with no zero padding, then the time of day.
         Dim datz = Day(Date.Now) & "/" & Month(Date.Now) & "/" & Year(Date.Now) & " " & TimeOfDay & ""
@@ -121,8 +123,8 @@ Partial Public Class AuditConcluding
     End Sub
 
     ''' <summary>
-    ''' Navigation between screens uses Hide, which does not raise Closing. Only a real close
-    ''' returns to AuditLearning.
+    ''' Navigation between screens uses Hide, which does not raise Closing. Only a real close or
+    ''' the back image returns to AuditLearning.
     ''' </summary>
     Private Sub AuditConcluding_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         Dim ap As New AuditLearning
@@ -142,9 +144,8 @@ Partial Public Class AuditConcluding
     End Sub
 
     Private Sub image_back_MouseDown(sender As Object, e As MouseButtonEventArgs) Handles image_back.MouseDown
-        Dim ap As New AuditLearning
-        ap.Show()
-        Me.Hide()
+        ' Closing opens AuditLearning, so this window is closed rather than left hidden.
+        Me.Close()
     End Sub
 
 End Class

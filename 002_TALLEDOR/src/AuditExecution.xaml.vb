@@ -196,8 +196,8 @@ Public Class AuditExecution
     End Sub
 
     ''' <summary>
-    ''' Closing this window always opens AuditLearning. Navigation from this page uses Hide, which
-    ''' does not raise Closing, so only a real close reaches here.
+    ''' Closing this window always opens AuditLearning. Navigation to other pages uses Hide, which
+    ''' does not raise Closing, so only a real close or the back image reaches here.
     ''' </summary>
     Private Sub AuditExecution_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         Dim learningWindow As New AuditLearning
@@ -205,10 +205,8 @@ Public Class AuditExecution
     End Sub
 
     Private Sub image_back_MouseDown(sender As Object, e As System.Windows.Input.MouseButtonEventArgs) Handles image_back.MouseDown
-        Dim learningWindow As New AuditLearning
-        learningWindow.Show()
-        ' Hide rather than Close, so the Closing handler does not open a second AuditLearning.
-        Me.Hide()
+        ' Closing opens AuditLearning, so this window is closed rather than left hidden.
+        Me.Close()
     End Sub
 
     ''' <summary>
@@ -242,8 +240,8 @@ Public Class AuditExecution
 
     Private Sub image_ae_lm1_MouseDown(sender As Object, e As System.Windows.Input.MouseButtonEventArgs) Handles image_ae_lm1.MouseDown
         ' An error inside copy_files ends that call, and execution resumes here at the next
-        ' statement. The launcher is still started and the run is still recorded even when copying
-        ' or renaming failed.
+        ' statement. The launcher is still started, but the run is recorded only when copying and
+        ' launching both succeeded.
         On Error Resume Next
         ' copy_files takes a String, so the number 5 is converted to "5". Lesson folders sit four
         ' above the area number: area 1 uses m\5 and area 10 uses m\14.
@@ -251,6 +249,7 @@ Public Class AuditExecution
         ' Process.Start returns once the launcher has started. The run is therefore marked as soon
         ' as the lesson opens, not when it ends.
         System.Diagnostics.Process.Start(My.Application.Info.DirectoryPath & "\m\5\Launch_Story.exe")
+        If Err.Number <> 0 Then Exit Sub
 
         ' Day, month and year are joined without zero padding and stored as plain text.
         ' check_registry shows this text back unchanged in the tooltip and never parses it as a
@@ -287,6 +286,7 @@ Public Class AuditExecution
         ' Area 2 uses lesson folder m\6.
         copy_files(6)
         System.Diagnostics.Process.Start(My.Application.Info.DirectoryPath & "\m\6\Launch_Story.exe")
+        If Err.Number <> 0 Then Exit Sub
 
         Dim last_run As String = Date.Now.Day & "/" & Date.Now.Month & "/" & Date.Now.Year & " " & TimeOfDay & ""
         image_ae_lm2.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
@@ -315,6 +315,7 @@ Public Class AuditExecution
         ' Area 3 uses lesson folder m\7.
         copy_files(7)
         System.Diagnostics.Process.Start(My.Application.Info.DirectoryPath & "\m\7\Launch_Story.exe")
+        If Err.Number <> 0 Then Exit Sub
 
         Dim last_run As String = Date.Now.Day & "/" & Date.Now.Month & "/" & Date.Now.Year & " " & TimeOfDay & ""
         image_ae_lm3.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
@@ -340,6 +341,7 @@ Public Class AuditExecution
         ' Area 4 uses lesson folder m\8.
         copy_files(8)
         System.Diagnostics.Process.Start(My.Application.Info.DirectoryPath & "\m\8\Launch_Story.exe")
+        If Err.Number <> 0 Then Exit Sub
 
         Dim last_run As String = Date.Now.Day & "/" & Date.Now.Month & "/" & Date.Now.Year & " " & TimeOfDay & ""
         image_ae_lm4.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
@@ -365,6 +367,7 @@ Public Class AuditExecution
         ' Area 5 uses lesson folder m\9.
         copy_files(9)
         System.Diagnostics.Process.Start(My.Application.Info.DirectoryPath & "\m\9\Launch_Story.exe")
+        If Err.Number <> 0 Then Exit Sub
 
         Dim last_run As String = Date.Now.Day & "/" & Date.Now.Month & "/" & Date.Now.Year & " " & TimeOfDay & ""
         image_ae_lm5.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
@@ -390,6 +393,7 @@ Public Class AuditExecution
         ' Area 6 uses lesson folder m\10.
         copy_files(10)
         System.Diagnostics.Process.Start(My.Application.Info.DirectoryPath & "\m\10\Launch_Story.exe")
+        If Err.Number <> 0 Then Exit Sub
 
         Dim last_run As String = Date.Now.Day & "/" & Date.Now.Month & "/" & Date.Now.Year & " " & TimeOfDay & ""
         image_ae_lm6.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
@@ -415,6 +419,7 @@ Public Class AuditExecution
         ' Area 7 uses lesson folder m\11.
         copy_files(11)
         System.Diagnostics.Process.Start(My.Application.Info.DirectoryPath & "\m\11\Launch_Story.exe")
+        If Err.Number <> 0 Then Exit Sub
 
         Dim last_run As String = Date.Now.Day & "/" & Date.Now.Month & "/" & Date.Now.Year & " " & TimeOfDay & ""
         image_ae_lm7.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
@@ -440,6 +445,7 @@ Public Class AuditExecution
         ' Area 8 uses lesson folder m\12.
         copy_files(12)
         System.Diagnostics.Process.Start(My.Application.Info.DirectoryPath & "\m\12\Launch_Story.exe")
+        If Err.Number <> 0 Then Exit Sub
 
         Dim last_run As String = Date.Now.Day & "/" & Date.Now.Month & "/" & Date.Now.Year & " " & TimeOfDay & ""
         image_ae_lm8.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
@@ -465,6 +471,7 @@ Public Class AuditExecution
         ' Area 9 uses lesson folder m\13.
         copy_files(13)
         System.Diagnostics.Process.Start(My.Application.Info.DirectoryPath & "\m\13\Launch_Story.exe")
+        If Err.Number <> 0 Then Exit Sub
 
         Dim last_run As String = Date.Now.Day & "/" & Date.Now.Month & "/" & Date.Now.Year & " " & TimeOfDay & ""
         image_ae_lm9.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
@@ -490,6 +497,7 @@ Public Class AuditExecution
         ' Area 10 uses lesson folder m\14.
         copy_files(14)
         System.Diagnostics.Process.Start(My.Application.Info.DirectoryPath & "\m\14\Launch_Story.exe")
+        If Err.Number <> 0 Then Exit Sub
 
         Dim last_run As String = Date.Now.Day & "/" & Date.Now.Month & "/" & Date.Now.Year & " " & TimeOfDay & ""
         image_ae_lm10.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))

@@ -85,10 +85,8 @@ Public Class AuditLearning
     End Sub
 
     Private Sub image_back_MouseDown(sender As Object, e As MouseButtonEventArgs) Handles image_back.MouseDown
-        Dim mw As New MainWindow
-        mw.Show()
-        ' Uses Hide rather than Close so the Closing handler does not open a second MainWindow.
-        Me.Hide()
+        ' Closing opens the new MainWindow, so this window is closed rather than left hidden.
+        Me.Close()
     End Sub
 
     Private Sub image_af_pre_MouseDown(sender As Object, e As MouseButtonEventArgs) Handles image_af_pre.MouseDown

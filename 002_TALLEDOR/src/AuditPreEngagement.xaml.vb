@@ -201,12 +201,13 @@ Public Class AuditPreEngagement
     End Sub
 
     Private Sub image_ae_lm2_MouseDown(sender As Object, e As MouseButtonEventArgs) Handles image_ae_lm2.MouseDown
-        ' Errors are skipped here, so a failed copy or launch still marks the lesson as run and
-        ' saves the date.
+        ' Errors are skipped here, and a failed copy or launch leaves before the lesson is marked as
+        ' run.
         On Error Resume Next
 
         copy_files(2)
         Process.Start(My.Application.Info.DirectoryPath & "\m\2\Launch_Story.exe")
+        If Err.Number <> 0 Then Exit Sub
 
         Dim run_date As String = Date.Now.Day & "/" & Date.Now.Month & "/" & Date.Now.Year & " " & TimeOfDay & ""
 
@@ -240,6 +241,7 @@ Public Class AuditPreEngagement
 
         copy_files(3)
         Process.Start(My.Application.Info.DirectoryPath & "\m\3\Launch_Story.exe")
+        If Err.Number <> 0 Then Exit Sub
 
         Dim run_date As String = Date.Now.Day & "/" & Date.Now.Month & "/" & Date.Now.Year & " " & TimeOfDay & ""
 
@@ -273,6 +275,7 @@ Public Class AuditPreEngagement
 
         copy_files(4)
         Process.Start(My.Application.Info.DirectoryPath & "\m\4\Launch_Story.exe")
+        If Err.Number <> 0 Then Exit Sub
 
         Dim run_date As String = Date.Now.Day & "/" & Date.Now.Month & "/" & Date.Now.Year & " " & TimeOfDay & ""
 
@@ -302,15 +305,11 @@ Public Class AuditPreEngagement
     End Sub
 
     ''' <summary>
-    ''' Every move to another window creates a new instance of that window, and this one is only
-    ''' hidden, so it stays in memory.
+    ''' Closing opens a new AuditLearning, so this window is closed rather than left hidden.
     ''' </summary>
     Private Sub image_back_MouseDown(sender As Object, e As MouseButtonEventArgs) Handles image_back.MouseDown
 
-        Dim obj As New AuditLearning
-        obj.Show()
-
-        Me.Hide()
+        Me.Close()
 
     End Sub
 

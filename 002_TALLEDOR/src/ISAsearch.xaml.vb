@@ -38,7 +38,7 @@ Public Class ISASearch
     ''' index. show_the_standard relies on that index pairing.
     ''' </summary>
     Private Sub perform_search()
-        On Error Resume Next
+        On Error GoTo search_failed
         lb_results.Items.Clear()
         lb_standards.Items.Clear()
 
@@ -81,8 +81,17 @@ Public Class ISASearch
             ' in the list.
             lb_standards.SelectedIndex = 0
         End If
+        SQLreader.Close()
         SQLcmd.Dispose()
         SQLconn.Close()
+        Exit Sub
+
+search_failed:
+        ' A database that cannot be opened or read (locked, damaged or without the standards table)
+        ' ends the search here, with the reader and connection closed.
+        If SQLreader IsNot Nothing Then SQLreader.Close()
+        SQLconn.Close()
+        MsgBox("Your Database file could not be read." & vbCrLf & "Please run the Updater to rectify this.")
     End Sub
 
     Private Sub show_the_standard()
@@ -149,7 +158,11 @@ Public Class ISASearch
     End Sub
 
     Private Sub lb_standards_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Input.KeyEventArgs) Handles lb_standards.KeyUp
-        show_the_standard()
+        ' As for a click, a key with nothing selected shows nothing.
+        If lb_standards.SelectedItem = "" Then
+        Else
+            show_the_standard()
+        End If
 
     End Sub
 

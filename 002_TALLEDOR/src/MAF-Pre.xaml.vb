@@ -100,12 +100,10 @@ Public Class MAF_Pre
     End Sub
 
     ''' <summary>
-    ''' A new AuditLearning is created on every click. This window is only hidden, so it stays
-    ''' alive.
+    ''' Closing opens a new AuditLearning, so this window is closed rather than left hidden.
     ''' </summary>
     Private Sub image_back_MouseDown(sender As Object, e As MouseButtonEventArgs) Handles image_back.MouseDown
-        Dim open_al As New AuditLearning
-        open_al.Show() : Me.Hide()
+        Me.Close()
     End Sub
 
     ''' <summary>

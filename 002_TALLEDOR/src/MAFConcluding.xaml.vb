@@ -33,8 +33,7 @@ Public Class MAFConcluding
     End Sub
 
     Private Sub image_back_MouseDown(sender As Object, e As MouseButtonEventArgs) Handles image_back.MouseDown
-        Dim open_al As New AuditLearning
-        open_al.Show() : Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub MAFConcluding_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing

@@ -67,13 +67,10 @@ Partial Public Class MAF_Execution
     End Sub
 
     ''' <summary>
-    ''' This hides the window instead of closing it, so Closing does not fire and this handler opens
-    ''' the menu itself. Each use leaves this hidden instance in memory.
+    ''' Closing opens the learning menu, so this window is closed rather than left hidden.
     ''' </summary>
     Private Sub image_back_MouseDown(sender As Object, e As MouseButtonEventArgs) Handles image_back.MouseDown
-        Dim new_window As New AuditLearning()
-        new_window.Show()
-        Me.Hide()
+        Me.Close()
     End Sub
 
     ''' <summary>

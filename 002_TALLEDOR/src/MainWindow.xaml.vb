@@ -3,7 +3,10 @@ Public Class MainWindow
     Private Sub lbl_auditlearning_MouseDown(sender As Object, e As MouseButtonEventArgs) Handles lbl_auditlearning.MouseDown
         Dim al As New AuditLearning
         al.Show()
-        Me.Hide()
+        ' AuditLearning opens a new MainWindow on the way back, so this one closes without ending the
+        ' program.
+        RemoveHandler Me.Closing, AddressOf MainWindow_Closing
+        Me.Close()
     End Sub
 
     Private Sub lbl_isasearch_MouseDown(sender As Object, e As MouseButtonEventArgs) Handles lbl_isasearch.MouseDown
@@ -17,7 +20,7 @@ Public Class MainWindow
     End Sub
 
     ''' <summary>
-    ''' The other screens only hide themselves, so closing the main menu ends the program.
+    ''' Other screens may still be hidden, so closing the main menu ends the program.
     ''' </summary>
     Private Sub MainWindow_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         Application.Current.Shutdown()

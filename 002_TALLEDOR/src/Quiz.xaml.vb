@@ -43,7 +43,7 @@ Public Class Quiz
             Dim l_com As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo", "Company", Nothing)
             Dim l_ck As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo", "ClientKey", Nothing)
 
-            webbrowser_quiz.Navigate(New Uri("http://www.examportal.example/quiz\startexamdemo.cgi?ucompany=" + l_com + "&u=" + l_fn + "&e=" + l_fe + "&installkey=" + l_ik + "&wid=" & lb_quiztorun.Content & "&clientkey=" & l_ck & ""))
+            webbrowser_quiz.Navigate(New Uri("http://www.examportal.example/quiz\startexamdemo.cgi?ucompany=" + System.Net.WebUtility.UrlEncode(l_com) + "&u=" + System.Net.WebUtility.UrlEncode(l_fn) + "&e=" + System.Net.WebUtility.UrlEncode(l_fe) + "&installkey=" + l_ik + "&wid=" & lb_quiztorun.Content & "&clientkey=" & l_ck & ""))
         End If
     End Sub
 

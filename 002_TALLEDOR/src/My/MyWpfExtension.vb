@@ -104,8 +104,13 @@ Module MyWpfExtension
                 s_WindowBeingCreated.Add(GetType(T), Nothing)
 
                 ' The constructor runs here. The caller's backing field is only assigned after it
-                ' returns.
-                Return New T
+                ' returns. The entry is removed afterwards, even when the constructor throws, so the
+                ' window can be created again.
+                Try
+                    Return New T
+                Finally
+                    s_WindowBeingCreated.Remove(GetType(T))
+                End Try
             Else
                 Return instance
             End If
