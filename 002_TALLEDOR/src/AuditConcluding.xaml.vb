@@ -21,33 +21,33 @@ Partial Public Class AuditConcluding
         ' The loop runs only for t = 1. Each array is sized t so that index t is valid.
         For t = 1 To 1
 
-            Dim dt(t) As Object, dtd(t) As Object, lq(t) As Object, lqd(t) As Object, lp(t) As Object, lpd(t) As Object
+            Dim lm(t) As Object, lmd(t) As Object, lq(t) As Object, lqd(t) As Object, pa(t) As Object, pad(t) As Object
 
             ' GetValue returns Nothing when the key or value is missing. Nothing never equals
             ' "YES", so an unset stage keeps its default icon.
-            dt(t) = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Concluding", "LM" & t & "", Nothing)
-            dtd(t) = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Concluding", "LMD" & t & "", Nothing)
+            lm(t) = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Concluding", "LM" & t & "", Nothing)
+            lmd(t) = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Concluding", "LMD" & t & "", Nothing)
 
             lq(t) = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Concluding", "LQ" & t & "", Nothing)
             lqd(t) = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Concluding", "LQD" & t & "", Nothing)
 
-            lp(t) = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Concluding", "PA" & t & "", Nothing)
-            lpd(t) = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Concluding", "PAD" & t & "", Nothing)
+            pa(t) = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Concluding", "PA" & t & "", Nothing)
+            pad(t) = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Concluding", "PAD" & t & "", Nothing)
 
             If t = 1 Then
                 ' Only the exact string "YES" counts. Any other stored value is treated as not
                 ' done.
-                If dt(t) = "YES" Then
+                If lm(t) = "YES" Then
                     image_ae_lm1.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
-                    image_ae_lm1.ToolTip = "Last Run : " & dtd(t) & ""
+                    image_ae_lm1.ToolTip = "Last Run : " & lmd(t) & ""
                 End If
                 If lq(t) = "YES" Then
                     image_ae_lq1.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
                     image_ae_lq1.ToolTip = "Last Attempt : " & lqd(t) & ""
                 End If
-                If lp(t) = "YES" Then
+                If pa(t) = "YES" Then
                     image_ae_lp1.Source = New BitmapImage(New Uri("/images/cursors/icon_check.png", UriKind.Relative))
-                    image_ae_lp1.ToolTip = "Passed on : " & lpd(t) & ""
+                    image_ae_lp1.ToolTip = "Passed on : " & pad(t) & ""
                 End If
             End If
         Next
@@ -78,14 +78,12 @@ Partial Public Class AuditConcluding
         path = My.Application.Info.DirectoryPath & "\m\" & e & "\story_content"
         Dim file As String
         file = "*.bin"
-        Dim G = 0
-        Dim rl As String
+        Dim newName As String
         ' This searches all subfolders of story_content and renames each .bin file to .swf.
-        For Each foldername In System.IO.Directory.GetFiles(path, file, System.IO.SearchOption.AllDirectories)
-            rl = foldername
-            rl = rl.Replace(".bin", ".swf")
-            FileSystem.Rename(foldername, rl)
-            G = G + 1
+        For Each strFile In System.IO.Directory.GetFiles(path, file, System.IO.SearchOption.AllDirectories)
+            newName = strFile
+            newName = newName.Replace(".bin", ".swf")
+            FileSystem.Rename(strFile, newName)
         Next
     End Sub
     Private Sub image_ae_lm1_MouseDown(sender As Object, e As MouseButtonEventArgs) Handles image_ae_lm1.MouseDown
@@ -100,16 +98,12 @@ Partial Public Class AuditConcluding
         If Err.Number <> 0 Then Exit Sub
 
         ' The date is written day first with no zero padding, then the time of day.
-        Dim datz = Day(Date.Now) & "/" & Month(Date.Now) & "/" & Year(Date.Now) & " " & TimeOfDay & ""
+        Dim run_date = Day(Date.Now) & "/" & Month(Date.Now) & "/" & Year(Date.Now) & " " & TimeOfDay & ""
         image_ae_lm1.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
-        image_ae_lm1.ToolTip = "Last Run : " & datz & ""
+        image_ae_lm1.ToolTip = "Last Run : " & run_date & ""
         ' check_registry reads LM1 and LMD1 when the screen is next built.
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Concluding", "LM1", "YES")
-        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Concluding", "LMD1", "" & datz & "")
-
-        Dim dt = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Concluding", "LM1", Nothing)
-        Dim dtd = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Concluding", "LMD1", Nothing)
-
+        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Concluding", "LMD1", "" & run_date & "")
     End Sub
 
     Private Sub image_ae_lq1_MouseDown(sender As Object, e As MouseButtonEventArgs) Handles image_ae_lq1.MouseDown
@@ -127,8 +121,8 @@ Partial Public Class AuditConcluding
     ''' the back image returns to AuditLearning.
     ''' </summary>
     Private Sub AuditConcluding_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
-        Dim ap As New AuditLearning
-        ap.Show()
+        Dim al As New AuditLearning
+        al.Show()
     End Sub
 
     Private Sub image_audit_execution_MouseDown(sender As Object, e As MouseButtonEventArgs) Handles image_audit_execution.MouseDown

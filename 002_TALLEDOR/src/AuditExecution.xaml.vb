@@ -23,173 +23,173 @@ Public Class AuditExecution
         For i = 1 To 10
             ' Each array is declared anew on every pass with upper bound i, and only element i is
             ' used, so nothing carries over between areas.
-            Dim agremget_lm(i) As Object
-            Dim agremgetd_lm(i) As Object
-            Dim agremget_lq(i) As Object
-            Dim agremgetd_lq(i) As Object
-            Dim agremget_lp(i) As Object
-            Dim agremgetd_lp(i) As Object
+            Dim lm(i) As Object
+            Dim lmd(i) As Object
+            Dim lq(i) As Object
+            Dim lqd(i) As Object
+            Dim pa(i) As Object
+            Dim pad(i) As Object
 
             ' GetValue gives Nothing when the key or the value is absent. Nothing never equals
             ' "YES", so that icon is left without a source.
-            agremget_lm(i) = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LM" & i & "", Nothing)
-            agremgetd_lm(i) = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LMD" & i & "", Nothing)
-            agremget_lq(i) = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LQ" & i & "", Nothing)
-            agremgetd_lq(i) = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LQD" & i & "", Nothing)
-            agremget_lp(i) = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "PA" & i & "", Nothing)
-            agremgetd_lp(i) = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "PAD" & i & "", Nothing)
+            lm(i) = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LM" & i & "", Nothing)
+            lmd(i) = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LMD" & i & "", Nothing)
+            lq(i) = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LQ" & i & "", Nothing)
+            lqd(i) = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LQD" & i & "", Nothing)
+            pa(i) = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "PA" & i & "", Nothing)
+            pad(i) = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "PAD" & i & "", Nothing)
 
             ' The ten blocks differ only in which named images they set. A new area needs both a
             ' block here and its three images in the XAML.
             If (i = 1) Then
-                If (agremget_lm(i) = "YES") Then
+                If (lm(i) = "YES") Then
                     image_ae_lm1.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
-                    image_ae_lm1.ToolTip = "Last Run : " & agremgetd_lm(i) & ""
+                    image_ae_lm1.ToolTip = "Last Run : " & lmd(i) & ""
                 End If
-                If (agremget_lq(i) = "YES") Then
+                If (lq(i) = "YES") Then
                     image_ae_lq1.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
-                    image_ae_lq1.ToolTip = "Last Attempt : " & agremgetd_lq(i) & ""
+                    image_ae_lq1.ToolTip = "Last Attempt : " & lqd(i) & ""
                 End If
                 ' A passed quiz shows icon_check, while a run lesson and an attempted quiz show
                 ' icon_blue.
-                If (agremget_lp(i) = "YES") Then
+                If (pa(i) = "YES") Then
                     image_ae_lp1.Source = New BitmapImage(New Uri("/images/cursors/icon_check.png", UriKind.Relative))
-                    image_ae_lp1.ToolTip = "Passed on : " & agremgetd_lp(i) & ""
+                    image_ae_lp1.ToolTip = "Passed on : " & pad(i) & ""
                 End If
             End If
 
             If (i = 2) Then
-                If (agremget_lm(i) = "YES") Then
+                If (lm(i) = "YES") Then
                     image_ae_lm2.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
-                    image_ae_lm2.ToolTip = "Last Run : " & agremgetd_lm(i) & ""
+                    image_ae_lm2.ToolTip = "Last Run : " & lmd(i) & ""
                 End If
-                If (agremget_lq(i) = "YES") Then
+                If (lq(i) = "YES") Then
                     image_ae_lq2.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
-                    image_ae_lq2.ToolTip = "Last Attempt : " & agremgetd_lq(i) & ""
+                    image_ae_lq2.ToolTip = "Last Attempt : " & lqd(i) & ""
                 End If
-                If (agremget_lp(i) = "YES") Then
+                If (pa(i) = "YES") Then
                     image_ae_lp2.Source = New BitmapImage(New Uri("/images/cursors/icon_check.png", UriKind.Relative))
-                    image_ae_lp2.ToolTip = "Passed on : " & agremgetd_lp(i) & ""
+                    image_ae_lp2.ToolTip = "Passed on : " & pad(i) & ""
                 End If
             End If
 
             If (i = 3) Then
-                If (agremget_lm(i) = "YES") Then
+                If (lm(i) = "YES") Then
                     image_ae_lm3.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
-                    image_ae_lm3.ToolTip = "Last Run : " & agremgetd_lm(i) & ""
+                    image_ae_lm3.ToolTip = "Last Run : " & lmd(i) & ""
                 End If
-                If (agremget_lq(i) = "YES") Then
+                If (lq(i) = "YES") Then
                     image_ae_lq3.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
-                    image_ae_lq3.ToolTip = "Last Attempt : " & agremgetd_lq(i) & ""
+                    image_ae_lq3.ToolTip = "Last Attempt : " & lqd(i) & ""
                 End If
-                If (agremget_lp(i) = "YES") Then
+                If (pa(i) = "YES") Then
                     image_ae_lp3.Source = New BitmapImage(New Uri("/images/cursors/icon_check.png", UriKind.Relative))
-                    image_ae_lp3.ToolTip = "Passed on : " & agremgetd_lp(i) & ""
+                    image_ae_lp3.ToolTip = "Passed on : " & pad(i) & ""
                 End If
             End If
 
             If (i = 4) Then
-                If (agremget_lm(i) = "YES") Then
+                If (lm(i) = "YES") Then
                     image_ae_lm4.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
-                    image_ae_lm4.ToolTip = "Last Run : " & agremgetd_lm(i) & ""
+                    image_ae_lm4.ToolTip = "Last Run : " & lmd(i) & ""
                 End If
-                If (agremget_lq(i) = "YES") Then
+                If (lq(i) = "YES") Then
                     image_ae_lq4.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
-                    image_ae_lq4.ToolTip = "Last Attempt : " & agremgetd_lq(i) & ""
+                    image_ae_lq4.ToolTip = "Last Attempt : " & lqd(i) & ""
                 End If
-                If (agremget_lp(i) = "YES") Then
+                If (pa(i) = "YES") Then
                     image_ae_lp4.Source = New BitmapImage(New Uri("/images/cursors/icon_check.png", UriKind.Relative))
-                    image_ae_lp4.ToolTip = "Passed on : " & agremgetd_lp(i) & ""
+                    image_ae_lp4.ToolTip = "Passed on : " & pad(i) & ""
                 End If
             End If
 
             If (i = 5) Then
-                If (agremget_lm(i) = "YES") Then
+                If (lm(i) = "YES") Then
                     image_ae_lm5.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
-                    image_ae_lm5.ToolTip = "Last Run : " & agremgetd_lm(i) & ""
+                    image_ae_lm5.ToolTip = "Last Run : " & lmd(i) & ""
                 End If
-                If (agremget_lq(i) = "YES") Then
+                If (lq(i) = "YES") Then
                     image_ae_lq5.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
-                    image_ae_lq5.ToolTip = "Last Attempt : " & agremgetd_lq(i) & ""
+                    image_ae_lq5.ToolTip = "Last Attempt : " & lqd(i) & ""
                 End If
-                If (agremget_lp(i) = "YES") Then
+                If (pa(i) = "YES") Then
                     image_ae_lp5.Source = New BitmapImage(New Uri("/images/cursors/icon_check.png", UriKind.Relative))
-                    image_ae_lp5.ToolTip = "Passed on : " & agremgetd_lp(i) & ""
+                    image_ae_lp5.ToolTip = "Passed on : " & pad(i) & ""
                 End If
             End If
 
             If (i = 6) Then
-                If (agremget_lm(i) = "YES") Then
+                If (lm(i) = "YES") Then
                     image_ae_lm6.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
-                    image_ae_lm6.ToolTip = "Last Run : " & agremgetd_lm(i) & ""
+                    image_ae_lm6.ToolTip = "Last Run : " & lmd(i) & ""
                 End If
-                If (agremget_lq(i) = "YES") Then
+                If (lq(i) = "YES") Then
                     image_ae_lq6.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
-                    image_ae_lq6.ToolTip = "Last Attempt : " & agremgetd_lq(i) & ""
+                    image_ae_lq6.ToolTip = "Last Attempt : " & lqd(i) & ""
                 End If
-                If (agremget_lp(i) = "YES") Then
+                If (pa(i) = "YES") Then
                     image_ae_lp6.Source = New BitmapImage(New Uri("/images/cursors/icon_check.png", UriKind.Relative))
-                    image_ae_lp6.ToolTip = "Passed on : " & agremgetd_lp(i) & ""
+                    image_ae_lp6.ToolTip = "Passed on : " & pad(i) & ""
                 End If
             End If
 
             If (i = 7) Then
-                If (agremget_lm(i) = "YES") Then
+                If (lm(i) = "YES") Then
                     image_ae_lm7.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
-                    image_ae_lm7.ToolTip = "Last Run : " & agremgetd_lm(i) & ""
+                    image_ae_lm7.ToolTip = "Last Run : " & lmd(i) & ""
                 End If
-                If (agremget_lq(i) = "YES") Then
+                If (lq(i) = "YES") Then
                     image_ae_lq7.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
-                    image_ae_lq7.ToolTip = "Last Attempt : " & agremgetd_lq(i) & ""
+                    image_ae_lq7.ToolTip = "Last Attempt : " & lqd(i) & ""
                 End If
-                If (agremget_lp(i) = "YES") Then
+                If (pa(i) = "YES") Then
                     image_ae_lp7.Source = New BitmapImage(New Uri("/images/cursors/icon_check.png", UriKind.Relative))
-                    image_ae_lp7.ToolTip = "Passed on : " & agremgetd_lp(i) & ""
+                    image_ae_lp7.ToolTip = "Passed on : " & pad(i) & ""
                 End If
             End If
 
             If (i = 8) Then
-                If (agremget_lm(i) = "YES") Then
+                If (lm(i) = "YES") Then
                     image_ae_lm8.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
-                    image_ae_lm8.ToolTip = "Last Run : " & agremgetd_lm(i) & ""
+                    image_ae_lm8.ToolTip = "Last Run : " & lmd(i) & ""
                 End If
-                If (agremget_lq(i) = "YES") Then
+                If (lq(i) = "YES") Then
                     image_ae_lq8.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
-                    image_ae_lq8.ToolTip = "Last Attempt : " & agremgetd_lq(i) & ""
+                    image_ae_lq8.ToolTip = "Last Attempt : " & lqd(i) & ""
                 End If
-                If (agremget_lp(i) = "YES") Then
+                If (pa(i) = "YES") Then
                     image_ae_lp8.Source = New BitmapImage(New Uri("/images/cursors/icon_check.png", UriKind.Relative))
-                    image_ae_lp8.ToolTip = "Passed on : " & agremgetd_lp(i) & ""
+                    image_ae_lp8.ToolTip = "Passed on : " & pad(i) & ""
                 End If
             End If
 
             If (i = 9) Then
-                If (agremget_lm(i) = "YES") Then
+                If (lm(i) = "YES") Then
                     image_ae_lm9.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
-                    image_ae_lm9.ToolTip = "Last Run : " & agremgetd_lm(i) & ""
+                    image_ae_lm9.ToolTip = "Last Run : " & lmd(i) & ""
                 End If
-                If (agremget_lq(i) = "YES") Then
+                If (lq(i) = "YES") Then
                     image_ae_lq9.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
-                    image_ae_lq9.ToolTip = "Last Attempt : " & agremgetd_lq(i) & ""
+                    image_ae_lq9.ToolTip = "Last Attempt : " & lqd(i) & ""
                 End If
-                If (agremget_lp(i) = "YES") Then
+                If (pa(i) = "YES") Then
                     image_ae_lp9.Source = New BitmapImage(New Uri("/images/cursors/icon_check.png", UriKind.Relative))
-                    image_ae_lp9.ToolTip = "Passed on : " & agremgetd_lp(i) & ""
+                    image_ae_lp9.ToolTip = "Passed on : " & pad(i) & ""
                 End If
             End If
 
             If (i = 10) Then
-                If (agremget_lm(i) = "YES") Then
+                If (lm(i) = "YES") Then
                     image_ae_lm10.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
-                    image_ae_lm10.ToolTip = "Last Run : " & agremgetd_lm(i) & ""
+                    image_ae_lm10.ToolTip = "Last Run : " & lmd(i) & ""
                 End If
-                If (agremget_lq(i) = "YES") Then
+                If (lq(i) = "YES") Then
                     image_ae_lq10.Source = New BitmapImage(New Uri("/images/cursors/icon_blue.png", UriKind.Relative))
-                    image_ae_lq10.ToolTip = "Last Attempt : " & agremgetd_lq(i) & ""
+                    image_ae_lq10.ToolTip = "Last Attempt : " & lqd(i) & ""
                 End If
-                If (agremget_lp(i) = "YES") Then
+                If (pa(i) = "YES") Then
                     image_ae_lp10.Source = New BitmapImage(New Uri("/images/cursors/icon_check.png", UriKind.Relative))
-                    image_ae_lp10.ToolTip = "Passed on : " & agremgetd_lp(i) & ""
+                    image_ae_lp10.ToolTip = "Passed on : " & pad(i) & ""
                 End If
             End If
         Next
@@ -225,7 +225,6 @@ Public Class AuditExecution
 
         Dim Dir As String = My.Application.Info.DirectoryPath & "\m\" & id & "\story_content"
         Dim FileType As String = "*.bin"
-        Dim counting As Integer = 0
         ' Once a folder has been prepared, no *.bin files are left. Later runs find nothing to
         ' rename, and only the five copies repeat.
         For Each strFile As String In System.IO.Directory.GetFiles(Dir, FileType, SearchOption.AllDirectories)
@@ -234,7 +233,6 @@ Public Class AuditExecution
             ' Rename fails if a file with the new name already exists. The error leaves
             ' copy_files, so the remaining files in the loop are not renamed.
             FileSystem.Rename(strFile, newName)
-            counting += 1
         Next
     End Sub
 
@@ -261,8 +259,6 @@ Public Class AuditExecution
         ' writes only the LM and LMD values; LQ, LQD, PA and PAD are only read here.
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LM1", "YES")
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LMD1", "" & last_run & "")
-        Dim agremget_lm As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LM1", Nothing)
-        Dim agremgetd_lm As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LMD1", Nothing)
     End Sub
 
     ''' <summary>
@@ -293,8 +289,6 @@ Public Class AuditExecution
         image_ae_lm2.ToolTip = "Last Run : " & last_run & ""
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LM2", "YES")
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LMD2", "" & last_run & "")
-        Dim agremget_lm As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LM2", Nothing)
-        Dim agremgetd_lm As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LMD2", Nothing)
     End Sub
 
     ''' <summary>
@@ -322,8 +316,6 @@ Public Class AuditExecution
         image_ae_lm3.ToolTip = "Last Run : " & last_run & ""
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LM3", "YES")
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LMD3", "" & last_run & "")
-        Dim agremget_lm As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LM3", Nothing)
-        Dim agremgetd_lm As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LMD3", Nothing)
     End Sub
 
     Private Sub image_ae_lq3_MouseDown(sender As Object, e As System.Windows.Input.MouseButtonEventArgs) Handles image_ae_lq3.MouseDown
@@ -348,8 +340,6 @@ Public Class AuditExecution
         image_ae_lm4.ToolTip = "Last Run : " & last_run & ""
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LM4", "YES")
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LMD4", "" & last_run & "")
-        Dim agremget_lm As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LM4", Nothing)
-        Dim agremgetd_lm As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LMD4", Nothing)
     End Sub
 
     Private Sub image_ae_lq4_MouseDown(sender As Object, e As System.Windows.Input.MouseButtonEventArgs) Handles image_ae_lq4.MouseDown
@@ -374,8 +364,6 @@ Public Class AuditExecution
         image_ae_lm5.ToolTip = "Last Run : " & last_run & ""
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LM5", "YES")
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LMD5", "" & last_run & "")
-        Dim agremget_lm As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LM5", Nothing)
-        Dim agremgetd_lm As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LMD5", Nothing)
     End Sub
 
     Private Sub image_ae_lq5_MouseDown(sender As Object, e As System.Windows.Input.MouseButtonEventArgs) Handles image_ae_lq5.MouseDown
@@ -400,8 +388,6 @@ Public Class AuditExecution
         image_ae_lm6.ToolTip = "Last Run : " & last_run & ""
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LM6", "YES")
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LMD6", "" & last_run & "")
-        Dim agremget_lm As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LM6", Nothing)
-        Dim agremgetd_lm As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LMD6", Nothing)
     End Sub
 
     Private Sub image_ae_lq6_MouseDown(sender As Object, e As System.Windows.Input.MouseButtonEventArgs) Handles image_ae_lq6.MouseDown
@@ -426,8 +412,6 @@ Public Class AuditExecution
         image_ae_lm7.ToolTip = "Last Run : " & last_run & ""
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LM7", "YES")
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LMD7", "" & last_run & "")
-        Dim agremget_lm As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LM7", Nothing)
-        Dim agremgetd_lm As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LMD7", Nothing)
     End Sub
 
     Private Sub image_ae_lq7_MouseDown(sender As Object, e As System.Windows.Input.MouseButtonEventArgs) Handles image_ae_lq7.MouseDown
@@ -452,8 +436,6 @@ Public Class AuditExecution
         image_ae_lm8.ToolTip = "Last Run : " & last_run & ""
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LM8", "YES")
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LMD8", "" & last_run & "")
-        Dim agremget_lm As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LM8", Nothing)
-        Dim agremgetd_lm As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LMD8", Nothing)
     End Sub
 
     Private Sub image_ae_lq8_MouseDown(sender As Object, e As System.Windows.Input.MouseButtonEventArgs) Handles image_ae_lq8.MouseDown
@@ -478,8 +460,6 @@ Public Class AuditExecution
         image_ae_lm9.ToolTip = "Last Run : " & last_run & ""
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LM9", "YES")
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LMD9", "" & last_run & "")
-        Dim agremget_lm As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LM9", Nothing)
-        Dim agremgetd_lm As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LMD9", Nothing)
     End Sub
 
     Private Sub image_ae_lq9_MouseDown(sender As Object, e As System.Windows.Input.MouseButtonEventArgs) Handles image_ae_lq9.MouseDown
@@ -506,8 +486,6 @@ Public Class AuditExecution
         ' 10.
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LM10", "YES")
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LMD10", "" & last_run & "")
-        Dim agremget_lm As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LM10", Nothing)
-        Dim agremgetd_lm As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Execution", "LMD10", Nothing)
     End Sub
 
     Private Sub image_ae_lq10_MouseDown(sender As Object, e As System.Windows.Input.MouseButtonEventArgs) Handles image_ae_lq10.MouseDown

@@ -136,7 +136,6 @@ Public Class AuditPreEngagement
 
         Dim str_Folder As String = My.Application.Info.DirectoryPath & "\m\" & e & "\story_content"
         Dim Yourfileextensions As String = "*.bin"
-        Dim intFile As Integer = 0
         Dim Newname As String
         ' Directory.GetFiles throws if story_content does not exist in the lesson folder.
         Dim arrFiles() As String = Directory.GetFiles(str_Folder, Yourfileextensions, SearchOption.AllDirectories)
@@ -147,7 +146,6 @@ Public Class AuditPreEngagement
             Newname = strFile
             Newname = Newname.Replace(".bin", ".swf")
             Rename(strFile, Newname)
-            intFile += 1
         Next
 
     End Sub
@@ -174,9 +172,6 @@ Public Class AuditPreEngagement
         ' the window reopens.
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Pre", "LM1", "YES")
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Pre", "LMD1", "" & run_date & "")
-
-        Dim LM As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Pre", "LM1", Nothing)
-        Dim LMD As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Pre", "LMD1", Nothing)
 
     End Sub
 
@@ -217,9 +212,6 @@ Public Class AuditPreEngagement
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Pre", "LM2", "YES")
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Pre", "LMD2", "" & run_date & "")
 
-        Dim LM As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Pre", "LM2", Nothing)
-        Dim LMD As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Pre", "LMD2", Nothing)
-
     End Sub
 
     Private Sub image_ae_lq2_MouseDown(sender As Object, e As MouseButtonEventArgs) Handles image_ae_lq2.MouseDown
@@ -251,9 +243,6 @@ Public Class AuditPreEngagement
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Pre", "LM3", "YES")
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Pre", "LMD3", "" & run_date & "")
 
-        Dim LM As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Pre", "LM3", Nothing)
-        Dim LMD As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Pre", "LMD3", Nothing)
-
     End Sub
 
     Private Sub image_ae_lq3_MouseDown(sender As Object, e As MouseButtonEventArgs) Handles image_ae_lq3.MouseDown
@@ -284,9 +273,6 @@ Public Class AuditPreEngagement
 
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Pre", "LM4", "YES")
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\syrezo\Pre", "LMD4", "" & run_date & "")
-
-        Dim LM As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Pre", "LM4", Nothing)
-        Dim LMD As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\Pre", "LMD4", Nothing)
 
     End Sub
 
