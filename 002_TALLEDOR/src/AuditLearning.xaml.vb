@@ -19,7 +19,7 @@ Public Class AuditLearning
     Private a7 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\AuditFile", "7", Nothing)
     Private a8 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\AuditFile", "8", Nothing)
     Private a9 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\AuditFile", "9", Nothing)
-    Private a110 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\AuditFile", "10", Nothing)
+    Private a10 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\AuditFile", "10", Nothing)
     Private a15 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\syrezo\AuditFile", "15", Nothing)
 
     Public Sub New()

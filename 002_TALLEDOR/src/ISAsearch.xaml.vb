@@ -105,23 +105,23 @@ search_failed:
         System.Windows.Forms.Clipboard.SetDataObject(tb_search.Text)
 
         'now we can find the text in the main engine, with the auto highlight function
-        keybd_event(&H9, &H0, &H0, 0)
-        keybd_event(&H9, &H0, &H2, 0)
+        keybd_event(&H9, &H0, KEYEVENTF_KEYDOWN, 0)
+        keybd_event(&H9, &H0, KEYEVENTF_KEYUP, 0)
 
         'ctrl F for find       
-        keybd_event(&HA2, &H0, &H0, 0)
-        keybd_event(&H46, &H0, &H0, 0)
-        keybd_event(&H46, &H0, &H2, 0)
+        keybd_event(&HA2, &H0, KEYEVENTF_KEYDOWN, 0)
+        keybd_event(&H46, &H0, KEYEVENTF_KEYDOWN, 0)
+        keybd_event(&H46, &H0, KEYEVENTF_KEYUP, 0)
         ' Control is released after F, so the chord registers and no modifier stays held.
-        keybd_event(&HA2, &H0, &H2, 0)
+        keybd_event(&HA2, &H0, KEYEVENTF_KEYUP, 0)
 
         'ctrl V to paste in the search term from isasearch copy operation
-        keybd_event(&HA2, &H0, &H0, 0)
+        keybd_event(&HA2, &H0, KEYEVENTF_KEYDOWN, 0)
         ' The paste relies on the clipboard text set above and on the find box having focus by
         ' now.
-        keybd_event(&H56, &H0, &H0, 0)
-        keybd_event(&H56, &H0, &H2, 0)
-        keybd_event(&HA2, &H0, &H2, 0)
+        keybd_event(&H56, &H0, KEYEVENTF_KEYDOWN, 0)
+        keybd_event(&H56, &H0, KEYEVENTF_KEYUP, 0)
+        keybd_event(&HA2, &H0, KEYEVENTF_KEYUP, 0)
 
     End Sub
 

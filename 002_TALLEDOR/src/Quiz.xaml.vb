@@ -11,7 +11,7 @@ Public Class Quiz
 
         ' Add any initialization after the InitializeComponent() call.
         image_continue.Visibility = System.Windows.Visibility.Hidden
-        QuizWindow.webbrowser_quiz.Navigate(New Uri(My.Application.Info.DirectoryPath + "\blankloading.html"))
+        webbrowser_quiz.Navigate(New Uri(My.Application.Info.DirectoryPath + "\blankloading.html"))
         wb_quiz_onlinecheck.Navigate(New Uri("http://online.quizservice.example/v2/onlinecheck.cgi"))
 
     End Sub
@@ -25,8 +25,8 @@ Public Class Quiz
         On Error Resume Next
 
         webbrowser_quiz.Navigate(New Uri(My.Application.Info.DirectoryPath + "\blankloadingfin.html"))
-        Dim temporary_blank As New AuditLearning
-        temporary_blank.Show()
+        Dim al As New AuditLearning
+        al.Show()
 
     End Sub
 
@@ -52,20 +52,15 @@ Public Class Quiz
         On Error Resume Next
         Dim document = webbrowser_quiz.Document
         Dim innerhtml = document.documentElement.InnerHtml
-        Dim temp As String : temp = ""
         If innerhtml.contains("PASSED") Then
             Dim vArray() As String
-            temp = temp & innerhtml & ""
-            vArray = Split(temp, "##########")
+            vArray = Split(innerhtml, "##########")
 
             Dim kelvin As String = vArray(1)
             If kelvin Is Nothing Then
                 kelvin = ""
             End If
             Dim vArray2() As String
-            If kelvin Is Nothing Then
-                kelvin = ""
-            End If
             vArray2 = Split(kelvin, "#")
 
             Dim date_complete As String = DateTime.Now.Day & "/" & DateTime.Now.Month & "/" & DateTime.Now.Year & " " & TimeOfDay & ""

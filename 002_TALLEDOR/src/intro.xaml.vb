@@ -8,7 +8,6 @@ Imports Microsoft.Win32
 
 Public Class Intro
     Dim _mytimer As New Windows.Threading.DispatcherTimer 'system.windows.threading.dispatchertimer
-    Dim _mytimer2 As New Windows.Threading.DispatcherTimer 'system.windows.threading.dispatchertimer
     Dim startupcount As Integer = 0 'count amount of times
     Dim startupfolder = AppDomain.CurrentDomain.BaseDirectory
     Public Sub New()
@@ -97,9 +96,9 @@ Public Class Intro
         canvas_brokenGlass.Visibility = Windows.Visibility.Visible 'show broken screen image
         ' The sound plays only on the first tick.
         If startupcount = 0 Then
-            Dim scratch As New System.Uri("" & startupfolder & "\audio\thud.wav")
+            Dim thud_sound As New System.Uri("" & startupfolder & "\audio\thud.wav")
             Dim mpSoundPlayer As New MediaPlayer
-            mpSoundPlayer.Open(scratch)
+            mpSoundPlayer.Open(thud_sound)
             mpSoundPlayer.Play()
         End If
         startupcount = startupcount + 1
